@@ -20,3 +20,7 @@ Public Enum EStationSection As Integer
     <DisplayName("Другое")> OTHER
     <DisplayName("Избранное")> FAVORITES
 End Enum
+
+Public Enum EBitrateRecord As Integer
+    kbps_128 = 128
+End Enum

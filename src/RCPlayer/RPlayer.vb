@@ -499,7 +499,7 @@ Public Class RPlayer
                 m_funMetaSync = New SYNCPROC(AddressOf fCallbackMetaSync)
                 m_funEndSync = Nothing
                 m_funEndSync = New SYNCPROC(AddressOf fCallbackEndSync)
-                Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_END, 0, m_funMetaSync, IntPtr.Zero)
+                Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_END, 0, m_funEndSync, IntPtr.Zero)
                 Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_META, 0, m_funMetaSync, IntPtr.Zero)
                 Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_OGG_CHANGE, 0, m_funMetaSync, IntPtr.Zero)
                 Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_WMA_CHANGE, 0, m_funMetaSync, IntPtr.Zero)
