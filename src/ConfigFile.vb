@@ -72,6 +72,7 @@ Public Class ConfigFile
        End Select
      End If
    Catch ex As Exception
+     If m_fsConfFile IsNot Nothing Then m_fsConfFile.Close()
      Throw New Exception("Ошибка во время открытия файла конфигурации")
    End Try
  End Function

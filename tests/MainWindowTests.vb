@@ -88,5 +88,9 @@ Public Class MainWindowTests
         Assert.True(frmStart.Visible)
         Assert.Equal(50, frmStart.m_intCurrVol)
         Assert.True(frmStart.btnQualityNormal.Checked)
+        ' The settings of this run are still saved.
+        frmStart.btnVolDown.PerformClick()
+        frmStart.Close()
+        Assert.Equal(40, StartMain(True).m_intCurrVol)
     End Sub
 End Class
