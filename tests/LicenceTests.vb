@@ -4,11 +4,7 @@ Imports RCPRO
 ''' The licence (it refuses here), the links to the browser, the computer description and the TV window.
 ''' </summary>
 Public Class LicenceTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits WindowTests
 
     <Fact>
     Public Sub ChoosingATVChannelAsksTheLicenceWhichRefuses()
@@ -23,6 +19,13 @@ Public Class LicenceTests
         Assert.Equal(60, frmStart.m_intCurrVol)
         frmTVWin.btnTvShowChLst.PerformClick()
         Assert.False(frmTVWin.pnl_ChannelsList.Visible)
+        ' The pin on the window's button strip keeps it on top.
+        AllControls(frmTVWin).OfType(Of Button)().Single(Function(b) b.Text = ChrW(&H25B2)).PerformClick()
+        Assert.True(frmTVWin.TopMost)
+        Assert.False(frmTVWin.ShowInTaskbar)
+        frmTVWin.btnTvPause.PerformClick()
+        frmTVWin.StatusInfo()
+        Assert.Equal("остановлено", frmTVWin.lblPlayerStatus.Values.Text)
 
         Dim bNoRegShown As Boolean = False
         WhenFormOpens(Of frmNoReg)(Sub(f)

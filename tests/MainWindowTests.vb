@@ -4,11 +4,7 @@ Imports RCPRO
 ''' Start, the catalogue by section, favourites and the settings kept across restarts.
 ''' </summary>
 Public Class MainWindowTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits WindowTests
 
     <Fact>
     Public Sub TheWindowsOfTheProgramOpen()

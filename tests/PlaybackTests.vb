@@ -4,11 +4,7 @@ Imports RCPRO
 ''' Playing a station from the stub server, its status line, stop, volume and recording.
 ''' </summary>
 Public Class PlaybackTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
+    Inherits WindowTests
 
     Private Function PlayStation(ByVal eSection As EStationSection, ByVal intIndex As Integer) As TestMain
         Dim frmStart As TestMain = StartMain()

@@ -5,13 +5,9 @@ Imports RCPRO
 ''' Start-up: the auto-update, the vendor's stream prefix and the ad window.
 ''' </summary>
 Public Class StartupTests
-    Implements IDisposable
+    Inherits WindowTests
 
     Private ReadOnly m_strUpdater As String = Path.Combine(m_strAppData, "Updates", "updts.exe")
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseAll()
-    End Sub
 
     <Fact>
     Public Sub ANewerVersionIsDownloadedAndRunAndTheProgramCloses()

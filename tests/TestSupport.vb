@@ -28,6 +28,17 @@ Public Class TestMain
 End Class
 
 ''' <summary>
+''' Each test ends with every window closed.
+''' </summary>
+Public MustInherit Class WindowTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+End Class
+
+''' <summary>
 ''' What tests/run.sh sets up: the stub server's data file and a home folder of its own.
 ''' </summary>
 Public Module TestSupport
