@@ -8,6 +8,8 @@ Public Class PlaybackTests
 
     Private Function PlayStation(ByVal eSection As EStationSection, ByVal intIndex As Integer) As TestMain
         Dim frmStart As TestMain = StartMain()
+        ' A station with only a low-quality link plays that one at any quality.
+        frmStart.btnQualityHigh.PerformClick()
         frmStart.lstSections.SelectedIndex = eSection
         frmStart.lstStations.SelectedIndex = intIndex
         Assert.True(WaitFor(Function() frmStart.lblPlayerStatus.Values.Text = "Играет музыка..."))
@@ -57,13 +59,13 @@ Public Class PlaybackTests
 
     <Fact>
     Public Sub RecordingWritesAGrowingMp3UntilStopped()
-        Dim frmStart As TestMain = PlayStation(EStationSection.ROCK, 0)
+        Dim frmStart As TestMain = PlayStation(EStationSection.OTHER, 1)
         frmStart.btnRecord.PerformClick()
         Assert.True(frmStart.btnRecord.Checked)
         Assert.Equal("Играет музыка и ведётся запись!", frmStart.lblPlayerStatus.Values.Text)
         Dim strFile As String = frmStart.Player.LameOutputFile
         Assert.Equal(frmStart.Player.Folder, Path.GetDirectoryName(strFile) & Path.DirectorySeparatorChar)
-        Assert.StartsWith("Рок Волна [", Path.GetFileName(strFile))
+        Assert.StartsWith("Детское радио [", Path.GetFileName(strFile))
         Assert.EndsWith(".mp3", strFile)
         WaitFor(Function() False, 2)
         Dim lngSize As Long = New FileInfo(strFile).Length
