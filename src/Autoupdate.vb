@@ -116,6 +116,7 @@ Public Class Autoupdate
       ' Запускаем асинхронную загрузку
       m_objWebClient.DownloadFileAsync(uriNewFile, m_strTemp)
     Catch ex As Exception
+      m_frmProgress.lblPrgs.Text = "Сожалеем, но произошла ошибка."
     End Try
   End Sub
   ''' <summary>

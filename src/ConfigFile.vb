@@ -38,7 +38,7 @@ Public Class ConfigFile
    End If
  End Sub
  ''' <summary>
- ''' Проверка наличия файла настроек и его открытие. если его нет - создание.
+ ''' Проверка наличия файла настроек и его открытие. если его нет - создание при сохранении.
  ''' </summary>
  ''' <param name="strConfFilePath">Путь до файла настроек</param>
  ''' <param name="eActionType">Действие: чтение, запись какого-то значения.</param>
@@ -47,9 +47,9 @@ Public Class ConfigFile
                           ByVal eActionType As EActionType) As Boolean
    Dim bIsFileOpen As Boolean = False
    Try
-     ' Проверяем полученный путь и проверяем наличие папки. Иначе создаём её
+     ' Проверяем полученный путь и проверяем наличие папки. Иначе создаём её (кроме чтения)
      If Not String.IsNullOrEmpty(strConfFilePath) Then
-       CheckAndCreateFolder(strConfFilePath)
+       If eActionType <> EActionType.ReadFile Then CheckAndCreateFolder(strConfFilePath)
        m_eActionType = eActionType
        m_strConfFilePath = strConfFilePath
        IsFileOpen = True
@@ -75,6 +75,7 @@ Public Class ConfigFile
      If m_fsConfFile IsNot Nothing Then m_fsConfFile.Close()
      Throw New Exception("Ошибка во время открытия файла конфигурации")
    End Try
+   Return IsFileOpen
  End Function
 
  Public Sub CloseFile()
@@ -94,6 +95,7 @@ Public Class ConfigFile
            m_fsConfFile.Close()
        End Select
      Catch ex As Exception
+       If m_fsConfFile IsNot Nothing Then m_fsConfFile.Close()
      End Try
      IsFileOpen = False
    End If

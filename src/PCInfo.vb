@@ -54,10 +54,8 @@ Public Class PCInfo
   ''' </summary>
   Protected Sub CheckPCInfoStatus()
     If m_newThread IsNot Nothing Then
-      If m_newThread.ThreadState = System.Threading.ThreadState.Running Then
-        If m_newThread.IsAlive Then
-          m_newThread.Join()
-        End If
+      If m_newThread.IsAlive Then
+        m_newThread.Join()
       End If
     End If
   End Sub
@@ -319,14 +317,17 @@ Public Class PCInfo
   Protected Function GetVal(ByRef searcher As ManagementObjectSearcher, ByRef strSect As String) As String
     Dim strVal As String = ""
     Dim objValue As Object = Nothing
-    Dim objMoc As ManagementObjectCollection = searcher.Get()
-    For Each objMObj As ManagementObject In objMoc
-      objValue = objMObj.GetPropertyValue(strSect)
-      If objValue IsNot Nothing Then
-        strVal = objValue.ToString.Trim
-        Exit For
-      End If
-    Next
+    Try
+      Dim objMoc As ManagementObjectCollection = searcher.Get()
+      For Each objMObj As ManagementObject In objMoc
+        objValue = objMObj.GetPropertyValue(strSect)
+        If objValue IsNot Nothing Then
+          strVal = objValue.ToString.Trim
+          Exit For
+        End If
+      Next
+    Catch ex As Exception
+    End Try
     Return strVal
   End Function
   Public Function PCInfoSerialization() As String
@@ -358,7 +359,7 @@ Public Class PCInfo
                      HDDTotalHeads, _
                      HDDTotalSectors)
     stb.AppendLine()
-    stb.AppendFormat("{0}", OSVersion.Version.ToString)
+    stb.AppendFormat("{0}", If(OSVersion Is Nothing, "", OSVersion.Version.ToString))
     stb.AppendLine()
     stb.AppendFormat("{0}", strHardwareID)
     stb.AppendLine()
@@ -383,7 +384,7 @@ Public Class PCInfo
       Case EComputerHardware.HDDTotalHeads : strValue = HDDTotalHeads
       Case EComputerHardware.HDDTotalSectors : strValue = HDDTotalSectors
       Case EComputerHardware.CompName : strValue = CompName
-      Case EComputerHardware.OSVersion : strValue = OSVersion.ToString
+      Case EComputerHardware.OSVersion : If OSVersion IsNot Nothing Then strValue = OSVersion.ToString
       Case EComputerHardware.OSFullName : strValue = OSFullName
       Case EComputerHardware.OSPlatform : strValue = OSPlatform
       Case EComputerHardware.CompOSVersion : strValue = CompOSVersion

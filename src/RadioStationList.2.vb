@@ -153,6 +153,7 @@ Partial Public Class RadioStationList
         Return bResult
     End Function
     Public Function AddRadioStation(ByRef strStationUID As String, ByRef strStationName As String, ByVal eSection As EStationSection, ByRef strLowUrl As String, Optional ByRef strNormalUrl As String = "", Optional ByRef strHightUrl As String = "", Optional ByRef strAdditionalInfo As String = "", Optional ByRef bShowSongInfo As Boolean = False, Optional ByRef bRadioStationForLite As Boolean = False, Optional ByRef bRadioStationBlocked As Boolean = False) As Boolean
+        m_tmpRadioStation = New RadioStation
         m_tmpRadioStation.InitNewInstance(strStationUID, strStationName, eSection, strLowUrl, strNormalUrl, strHightUrl, strAdditionalInfo, bShowSongInfo, bRadioStationForLite, bRadioStationBlocked)
         Return AddRadioStation(m_tmpRadioStation, False)
     End Function
@@ -285,7 +286,7 @@ Partial Public Class RadioStationList
         If bNeedReArrange And eSection <> EStationSection.WithoutSection Then
             For k = 0 To lstSection.Count - 1
                 i = lstSection(k).Index
-                If i >= 0 And i < lstStationList.Items.Count - 1 Then
+                If i >= 0 And i < lstStationList.Items.Count Then
                     lstStationList.Items(i) = lstSection(k).StationName
                 End If
             Next
@@ -344,7 +345,7 @@ Partial Public Class RadioStationList
         Dim eResult As EStationSection = EStationSection.WithoutSection
 
         Dim intIndex As Integer = GetEStationIndexByName(strStationName)
-        If intIndex >= 0 And intIndex < m_arrESectionValues.Length - 1 Then
+        If intIndex >= 0 And intIndex < m_arrESectionValues.Length Then
             eResult = m_arrESectionValues.GetValue(intIndex)
         End If
 

@@ -87,7 +87,7 @@ Public Class WebRequests
 
     Private Function ConnectToServer(ByVal eServerNumber As ERequestType, ByVal strServUrl As String, ByVal strUserPIN As String, ByVal strUserINSTID As String) As String
         Dim strText2Return As String = ""
-        Dim strRegPage As System.IO.StreamReader
+        Dim strRegPage As System.IO.StreamReader = Nothing
         Dim strRequestSID As String = ""
 
         Try
@@ -126,6 +126,7 @@ Public Class WebRequests
             strRegPage.Close()
 
         Catch
+            If strRegPage IsNot Nothing Then strRegPage.Close()
             strText2Return = "error"
         End Try
 

@@ -75,5 +75,23 @@ Public Class LicenceTests
         Assert.Contains("Memory             - " & My.Computer.Info.TotalPhysicalMemory.ToString, strText)
         Assert.Contains("OSFullName", strText)
         Assert.Contains("AppInfoTitle       - RCPRO", strText)
+
+        ' Before its fields are filled, the description has no OS version, and a failing query gives no value.
+        Dim objEmpty As New PCInfoQuery
+        Assert.Contains("OSVersion          - -", objEmpty.PCInfoSerialization())
+        Assert.Contains("RCPRO", objEmpty.PCInfoCustomSerialize("id", "RCPRO", "1.0"))
+        Assert.Equal("", objEmpty.Query("Win32_Processor", "NoSuchProperty"))
     End Sub
+
+    Private Class PCInfoQuery
+        Inherits PCInfo
+
+        Public Sub New()
+            MyBase.New(False)
+        End Sub
+
+        Public Function Query(ByVal strClass As String, ByVal strValueName As String) As String
+            Return GetVal(New System.Management.ManagementObjectSearcher(New System.Management.SelectQuery(strClass)), strValueName)
+        End Function
+    End Class
 End Class

@@ -43,6 +43,8 @@ Public Class MainWindowTests
     <Fact>
     Public Sub FavouritesAndSettingsAreKeptAcrossRestarts()
         Dim frmStart As TestMain = StartMain()
+        ' Reading settings that are not there yet makes no file.
+        Assert.False(File.Exists(Path.Combine(m_strAppData, "settings.cfg")))
         Dim strInstallID As String = frmStart.m_strInstallID
         Assert.False(String.IsNullOrEmpty(strInstallID))
         frmStart.lstSections.SelectedIndex = EStationSection.NEWS
@@ -74,6 +76,19 @@ Public Class MainWindowTests
         frmStart = StartMain(True)
         frmStart.lstSections.SelectedIndex = EStationSection.FAVORITES
         Assert.Equal({"Бизнес FM"}, frmStart.lstStations.Items.Cast(Of Object).Select(Function(o) o.ToString))
+    End Sub
+
+    <Fact>
+    Public Sub AStationAddedAfterALookupLeavesTheCatalogueAsItWas()
+        Dim objList As New RadioStationList
+        Dim guidFirst As New Guid("6f1d3a52-0b1e-4c11-9a01-000000000901")
+        objList.AddRadioStation(guidFirst.ToString, "Первая", EStationSection.POP, "http://first.example/low")
+        objList.GetRadioStation(guidFirst)
+        objList.AddRadioStation("6f1d3a52-0b1e-4c11-9a01-000000000902", "Вторая", EStationSection.ROCK, "http://second.example/low")
+        Assert.Equal("Первая", objList.GetRadioStation(guidFirst).StationName)
+        Assert.Equal(2, objList.RadioStationCount)
+        ' The last section is found by its name too.
+        Assert.Equal(EStationSection.FAVORITES, objList.GetEStationValueByName("FAVORITES"))
     End Sub
 
     <Fact>

@@ -60,6 +60,11 @@ Public Class PlaybackTests
     <Fact>
     Public Sub RecordingWritesAGrowingMp3UntilStopped()
         Dim frmStart As TestMain = PlayStation(EStationSection.OTHER, 1)
+        ' A record folder that is gone fails the first try; the next one records.
+        Directory.Delete(frmStart.Player.Folder, True)
+        frmStart.btnRecord.PerformClick()
+        Assert.False(frmStart.btnRecord.Checked)
+        Directory.CreateDirectory(frmStart.Player.Folder)
         frmStart.btnRecord.PerformClick()
         Assert.True(frmStart.btnRecord.Checked)
         Assert.Equal("Играет музыка и ведётся запись!", frmStart.lblPlayerStatus.Values.Text)
@@ -81,6 +86,43 @@ Public Class PlaybackTests
         WaitFor(Function() False, 2)
         Assert.Equal(lngSize, New FileInfo(strFile).Length)
         Assert.True(frmStart.Player.IsPlaying)
+    End Sub
+
+    <Fact>
+    Public Sub ARecordingWithNoFolderSetGoesToTheMusicFolder()
+        Dim strMusic As String = Environment.GetFolderPath(Environment.SpecialFolder.MyMusic)
+        Directory.CreateDirectory(strMusic)
+        Dim objPlayer As New RCPlayer.RPlayer(New Form)
+        objPlayer.LoadPlayer()
+        objPlayer.StartPlay("http://music.example/live", "Музыка", 128)
+        objPlayer.StartRecord()
+        Assert.Equal(strMusic, Path.GetDirectoryName(objPlayer.LameOutputFile))
+        objPlayer.UnloadPlayer()
+    End Sub
+
+    <Fact>
+    Public Sub ABitrateListInTheHeaderShowsItsFirstValue()
+        Dim frmStart As TestMain = StartMain()
+        frmStart.Player.StartPlay("http://list.example/live?icybr=128,%20128", "Список", 64)
+        Assert.True(WaitFor(Function() frmStart.lblSongInfo.Values.ExtraText = "128 Кбит/с"))
+    End Sub
+
+    <Fact>
+    Public Sub StopWorksWhileTheStationBuffers()
+        Dim frmStart As TestMain = StartMain()
+        Dim tmrStop As New System.Windows.Forms.Timer With {.Interval = 100}
+        Dim bStopped As Boolean = False
+        AddHandler tmrStop.Tick, Sub()
+                                     tmrStop.Stop()
+                                     frmStart.btnStop.PerformClick()
+                                     bStopped = True
+                                 End Sub
+        tmrStop.Start()
+        ' The stream ends before its buffer is three quarters full.
+        frmStart.Player.StartPlay("http://slow.example/live?end=1", "Медленная", 128)
+        Assert.True(bStopped)
+        Assert.False(frmStart.Player.IsPlaying)
+        Assert.Equal("Проигрывание остановленно!", frmStart.lblPlayerStatus.Values.Text)
     End Sub
 
     <Fact>

@@ -58,8 +58,7 @@ Public Class RPlayer
                 If Not IO.Directory.Exists(value) Then IO.Directory.CreateDirectory(value)
                 m_strFolder = value
             End If
-            ' This makes sure the folder ends with a separator, because record paths are built as
-            ' Folder & file name. Example: "C:\Music" becomes "C:\Music\".
+            ' This makes sure the folder ends with a separator. Example: "C:\Music" becomes "C:\Music\".
             If m_strFolder.LastIndexOf(IO.Path.DirectorySeparatorChar) <> m_strFolder.Length - 1 Then m_strFolder &= IO.Path.DirectorySeparatorChar
         End Set
     End Property
@@ -110,7 +109,7 @@ Public Class RPlayer
                 m_strRecordFileName = String.Format("{0} [{1}] RadioClicker.{2}", "Radio REC", DateTime.Now.ToString("dd.MM.yyyy HH-mm-ss"), m_strFileExt)
             End If
             'Set output file.
-            m_objLame.OutputFile = Folder & m_strRecordFileName
+            m_objLame.OutputFile = IO.Path.Combine(Folder, m_strRecordFileName)
             'Define the encoding quality. All values are by default equal for contant bit rate.
             m_objLame.LAME_Bitrate = eRecordBitrate 'Constant bitrate.
             m_objLame.LAME_Mode = 0
@@ -121,6 +120,8 @@ Public Class RPlayer
                 RaisePlayerEvent(EPlayerStatus.RecordStarted)
             Else
                 RaisePlayerEvent(EPlayerStatus.RecordProblem)
+                'Kill encoder, so that the next request tries again.
+                m_objLame = Nothing
             End If
 
         End If
@@ -311,7 +312,7 @@ Public Class RPlayer
             BassNet.Registration("registered.user@mail.example", "YOUR-BASS-REGISTRATION-KEY")
             'Before trying to initialize we mast do some verify.
             If Utils.HighWord(Bass.BASS_GetVersion()) <> 516 Then
-                RaisePlayerEvent(EPlayerStatus.WMALoadingProblem)
+                RaisePlayerEvent(EPlayerStatus.WrongBassVersion)
                 Exit Function
             Else
                 'We have only one AudioProfile. 
@@ -378,6 +379,8 @@ Public Class RPlayer
             Bass.BASS_PluginFree(0)
             Bass.BASS_Stop()
             Bass.BASS_Free()
+            If m_pProxyAgent <> IntPtr.Zero Then Runtime.InteropServices.Marshal.FreeHGlobal(m_pProxyAgent)
+            m_pProxyAgent = IntPtr.Zero
         Catch ex As Exception
         End Try
     End Sub
@@ -393,10 +396,12 @@ Public Class RPlayer
             m_strProxy = strNewProxy
             If Not String.IsNullOrEmpty(m_strProxy) Then
                 ' Every non-empty proxy value allocates a new unmanaged ANSI copy for BASS to
-                ' point at.
+                ' point at; the previous copy is freed once BASS points at the new one.
+                Dim pOldProxyAgent As IntPtr = m_pProxyAgent
                 m_pProxyAgent = Runtime.InteropServices.Marshal.StringToHGlobalAnsi(m_strProxy)
                 Bass.BASS_SetConfig(BASSConfig.BASS_CONFIG_NET_PROXY, 1)
                 Bass.BASS_SetConfigPtr(BASSConfig.BASS_CONFIG_NET_PROXY, m_pProxyAgent)
+                If pOldProxyAgent <> IntPtr.Zero Then Runtime.InteropServices.Marshal.FreeHGlobal(pOldProxyAgent)
             Else
                 ' An empty or null proxy switches the proxy setting off, but only when it is
                 ' currently on.
@@ -487,6 +492,9 @@ Public Class RPlayer
                     ElseIf (nProgress >= 0) Then
                         RaisePlayerEvent(EPlayerStatus.StationBuffering, nProgress.ToString())
                     End If
+                    ' The window goes on handling its messages (a stop among them) while the buffer fills.
+                    Threading.Thread.Sleep(100)
+                    Application.DoEvents()
                 End While
                 RaisePlayerEvent(EPlayerStatus.ReadyToPlayStation)
                 'SongInfo delegate.
@@ -692,20 +700,20 @@ Public Class RPlayer
             For Each onestr In strStationInfos
                 index = onestr.IndexOf("icy-br:")
                 If (index >= 0) Then
-                    ' icy-br is already in kbps. CInt throws on a non-numeric value, and nothing
-                    ' in this method catches it.
-                    SongBitrate = CInt(onestr.Substring(index + "icy-br:".Length).Trim())
+                    ' icy-br is already in kbps. Val takes the leading number, so "128,128" gives
+                    ' 128 and a value with no number gives 0.
+                    SongBitrate = CInt(Val(onestr.Substring(index + "icy-br:".Length).Trim()))
                 Else
                     index = onestr.IndexOf("CurrentBitrate :")
                     If (index >= 0) Then
-                        brInt = CInt(onestr.Substring(index + "CurrentBitrate :".Length).Trim())
+                        brInt = CInt(Val(onestr.Substring(index + "CurrentBitrate :".Length).Trim()))
                         ' This form reports bits per second, so 128000 becomes 128. CInt rounds to
                         ' even, so 127500 also gives 128.
                         SongBitrate = CInt(brInt / 1000)
                     Else
                         index = onestr.IndexOf("CurrentBitrate=")
                         If (index >= 0) Then
-                            bitcount = CInt(onestr.Substring(index + "CurrentBitrate=".Length).Trim())
+                            bitcount = CInt(Val(onestr.Substring(index + "CurrentBitrate=".Length).Trim()))
                             SongBitrate = bitcount / 1000
                         End If
                     End If
