@@ -23,7 +23,7 @@ Partial Public Class RadioStationList
             ' The text holds station UIDs separated by "|". Empty pieces are skipped, UIDs missing
             ' from the catalogue are skipped, and a malformed GUID throws FormatException.
             ' Stations are appended, so the saved order is restored.
-            Dim strValues() As String = strStationFavorites.Split(Chr(124))
+            Dim strValues() As String = strStationFavorites.Split(m_chStationSeparator)
             For Each strUID As String In strValues
                 If Not String.IsNullOrEmpty(strUID) Then
                     m_tmpRadioStation = GetRadioStation(New Guid(strUID))
@@ -42,7 +42,7 @@ Partial Public Class RadioStationList
 
         Try
             For Each objRadio In lstTemp
-                If m_strTemp.Length > 0 Then m_strTemp += "|"
+                If m_strTemp.Length > 0 Then m_strTemp += m_chStationSeparator
                 m_strTemp += objRadio.StationUID.ToString
             Next
         Catch
@@ -296,7 +296,7 @@ Partial Public Class RadioStationList
 
     Public Sub UpdateRadioStationLinks(ByVal e101ServType As frmMain.E101Server, Optional ByVal strNewRadioUrl As String = "")
         Dim strCurrRadio101Prefix As String = ""
-        Dim strRadio101PrefixNew As String = "http://mms.online.ru/"
+        Dim strRadio101PrefixNew As String = m_strRadio101PrefixFromSite
 
         If Not String.IsNullOrEmpty(strNewRadioUrl) Then
             strRadio101PrefixNew = strNewRadioUrl
@@ -318,8 +318,8 @@ Partial Public Class RadioStationList
                             strCurrRadio101Prefix = strRadio101PrefixNew
 
                         Case frmMain.E101Server.http
-                            tmpUrlLink = tmpUrlLink.Replace(m_strRadio101PrefixOriginal, "http://mms.online.ru/")
-                            strCurrRadio101Prefix = "http://mms.online.ru/"
+                            tmpUrlLink = tmpUrlLink.Replace(m_strRadio101PrefixOriginal, m_strRadio101PrefixHTTP)
+                            strCurrRadio101Prefix = m_strRadio101PrefixHTTP
 
                     End Select
 
