@@ -37,7 +37,7 @@ Public Class Autoupdate
     m_strDirectoryPathName = strDirectoryPathName & System.IO.Path.DirectorySeparatorChar
     ' Проверяем наличие папки, куда помещаем Autoupdate
     Try
-      Dim di As DirectoryInfo = Directory.CreateDirectory(strDirectoryPathName)
+      Directory.CreateDirectory(strDirectoryPathName)
     Catch ex As Exception
     End Try
   End Sub
@@ -110,7 +110,7 @@ Public Class Autoupdate
       AddHandler m_objWebClient.DownloadProgressChanged, New System.Net.DownloadProgressChangedEventHandler(AddressOf EventDownloadProgressChanged)
       AddHandler m_objWebClient.DownloadFileCompleted, AddressOf EventDownloadFileComplited
       ' Добавляем заголовки в запрос
-      m_objWebClient.Headers.Add(HttpRequestHeader.UserAgent, My.Application.Info.Title.ToString & " " & My.Application.Info.Version.ToString & " [" & m_frmParent.m_strInstallID & "]")
+      m_objWebClient.Headers.Add(HttpRequestHeader.UserAgent, My.Application.Info.Title & " " & My.Application.Info.Version.ToString & " [" & m_frmParent.m_strInstallID & "]")
       Dim uriNewFile As New Uri(m_objWebRequest.GetNewFilePath)
       m_strTemp = m_strDirectoryPathName & m_cstrAutoupdateFileName
       ' Запускаем асинхронную загрузку

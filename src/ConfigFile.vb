@@ -31,7 +31,7 @@ Public Class ConfigFile
    If Not String.IsNullOrEmpty(strConfFilePath) Then
      If Not File.Exists(strConfFilePath) Then
        Dim strFolder As String = Path.GetDirectoryName(strConfFilePath)
-       Dim di As DirectoryInfo = Directory.CreateDirectory(strFolder)
+       Directory.CreateDirectory(strFolder)
        Dim filestr As System.IO.FileStream = System.IO.File.Create(strConfFilePath)
        filestr.Close()
      End If

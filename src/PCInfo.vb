@@ -64,8 +64,7 @@ Public Class PCInfo
   ''' </summary>
   Public Property IsReady() As Boolean
     Get
-      Dim bReady As Boolean = m_bReady
-      If Not bReady Then
+      If Not m_bReady Then
         CheckPCInfoStatus()
       End If
       Return m_bReady
@@ -260,7 +259,7 @@ Public Class PCInfo
       CPUInfo = GetVal(m_objSearcher, "Name")
     End If
     Memory = My.Computer.Info.TotalPhysicalMemory.ToString
-    CompName = My.Computer.Name.ToString
+    CompName = My.Computer.Name
     If MakeQuerySearcher("Win32_VideoController") Then
       Video = GetVal(m_objSearcher, "VideoProcessor")
       VideoSize = GetVal(m_objSearcher, "AdapterRAM")

@@ -288,7 +288,7 @@ Public Class RadioStation
         Dim strStationUID As String
 
         arrStationBites = Convert.FromBase64String(TextDecript(strStationInfo))
-        arrStaionUIDBites = CType(Array.CreateInstance(GetType(Byte), StationUID.ToByteArray.Length), Byte())
+        arrStaionUIDBites = New Byte(StationUID.ToByteArray.Length - 1) {}
         Array.ConstrainedCopy(arrStationBites, arrStationBites.Length - arrStaionUIDBites.Length, arrStaionUIDBites, 0, arrStaionUIDBites.Length)
 
         Me.StationUID = New Guid(arrStaionUIDBites)
@@ -343,11 +343,7 @@ Public Class RadioStation
     ''' <returns>contain encoding information</returns>
     '''-----------------------------------------------------------------------------
     Protected Function TextEncript(ByRef strInfo As String) As String
-        Dim strResult As String
-
-        strResult = ""
-        strResult = strInfo
-        Return strResult
+        Return strInfo
     End Function
 
     '''-----------------------------------------------------------------------------
@@ -357,11 +353,7 @@ Public Class RadioStation
     ''' <param name="strInfo">paramter that contain encoding information for decoding</param>
     '''-----------------------------------------------------------------------------
     Protected Function TextDecript(ByRef strInfo As String) As String
-        Dim strResult As String
-
-        strResult = ""
-        strResult = strInfo
-        Return strResult
+        Return strInfo
     End Function
 
     '''-----------------------------------------------------------------------------
@@ -414,7 +406,7 @@ Public Class RadioStation
 
         bIsEmpty = True
         If Not String.IsNullOrEmpty(StationName) And _
-                (Me.StationSection = EStationSection.WithoutSection = False) And _
+                (Me.StationSection <> EStationSection.WithoutSection) And _
                     (StationQuality(ConvertStationQualityToInt(EStationQuality.Low)).Length > 0 Or _
                      StationQuality(ConvertStationQualityToInt(EStationQuality.Normal)).Length > 0 Or _
                      StationQuality(ConvertStationQualityToInt(EStationQuality.High)).Length > 0) Then

@@ -112,7 +112,7 @@ Public Class WebRequests
             request.Method = "GET"
             request.ContentType = "application/x-www-form-urlencoded"
             request.CookieContainer = New CookieContainer()
-            request.UserAgent = My.Application.Info.Title.ToString & " " & My.Application.Info.Version.ToString & " [" & strUserPIN & "]-[" & strUserINSTID & "]"
+            request.UserAgent = My.Application.Info.Title & " " & My.Application.Info.Version.ToString & " [" & strUserPIN & "]-[" & strUserINSTID & "]"
 
             Dim response As HttpWebResponse = request.GetResponse
             Dim objEncoding = System.Text.Encoding.GetEncoding("UTF-8")

@@ -20,7 +20,7 @@ Public Class frmAD
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        If MessageBox.Show("Показать это сообщение при следующем запуске?", My.Application.Info.Title.ToString, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
+        If MessageBox.Show("Показать это сообщение при следующем запуске?", My.Application.Info.Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.No Then
             ' Only a No answer stores the running version on the main form; Yes leaves the stored
             ' value as it was.
             m_objFrmMain.m_strAdMsgID = My.Application.Info.Version.ToString

@@ -92,8 +92,8 @@ Public Class RPlayer
             objTag.year = DateTime.Now.Year.ToString()
             objTag.genre = "Other"
             objTag.copyright = "Правообладатель"
-            objTag.comment = "Записано в " & My.Application.Info.Title.ToString() & " версии " & My.Application.Info.Version.ToString() & " (для ознакомительных целей и личного пользования)."
-            objTag.encodedby = My.Application.Info.Title.ToString() & " " & My.Application.Info.Version.ToString()
+            objTag.comment = "Записано в " & My.Application.Info.Title & " версии " & My.Application.Info.Version.ToString() & " (для ознакомительных целей и личного пользования)."
+            objTag.encodedby = My.Application.Info.Title & " " & My.Application.Info.Version.ToString()
             objTag.rating = "100"
             'Creating new instance of LAME, pass current radio channel handle to it.
             m_objLame = New EncoderLAME(m_streamRadioChannel)
@@ -340,7 +340,6 @@ Public Class RPlayer
                             Bass.BASS_SetConfig(BASSConfig.BASS_CONFIG_WMA_PREBUF, False)
                             ' Clears any proxy setting for the freshly initialized library.
                             Proxy = ""
-                            m_funStreamCallbackURL = Nothing
                             ' Kept in a field for the same reason: BASS calls it from native code
                             ' for as long as a URL stream exists.
                             m_funStreamCallbackURL = New DOWNLOADPROC(AddressOf fCallbackStreamInfo)
@@ -447,7 +446,6 @@ Public Class RPlayer
             'Switch the sort out UI freese.
             m_objMainForm.Cursor = Cursors.WaitCursor
             'Start Main Thread 
-            m_newThread = Nothing
             'Send request freq to the radiostation.
             m_newThread = New Threading.Thread(AddressOf ThreadStartPlay)
             m_newThread.Start()
@@ -461,9 +459,7 @@ Public Class RPlayer
             Else
                 'Show information about Station.
                 'Clear the Bass Cache.
-                m_streamTagInfo = Nothing
-                ' A new TAG_INFO is always created, because the field is reset just above.
-                If m_streamTagInfo Is Nothing Then m_streamTagInfo = New TAG_INFO(RadioStationLink)
+                m_streamTagInfo = New TAG_INFO(RadioStationLink)
                 Dim intStreamFileSize As Integer = -1
                 RaisePlayerEvent(EPlayerStatus.StationLoadingInProgress)
                 'Check buffer.
@@ -501,11 +497,9 @@ Public Class RPlayer
                 m_strSongInfoTmp = ""
                 GetRadioChannelInfo()
                 'Set sync callbacks.
-                m_funMetaSync = Nothing
                 ' The delegates are held in fields so the garbage collector keeps them alive while
                 ' native BASS holds pointers to them.
                 m_funMetaSync = New SYNCPROC(AddressOf fCallbackMetaSync)
-                m_funEndSync = Nothing
                 m_funEndSync = New SYNCPROC(AddressOf fCallbackEndSync)
                 Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_END, 0, m_funEndSync, IntPtr.Zero)
                 Bass.BASS_ChannelSetSync(m_streamRadioChannel, BASSSync.BASS_SYNC_META, 0, m_funMetaSync, IntPtr.Zero)
@@ -606,8 +600,7 @@ Public Class RPlayer
 
 #Region "Timer Proc"
     Private Sub TimerProc(sender As Object, e As EventArgs)
-        Dim stsNow As EPlayerStatus = EPlayerStatus.PlayerIsNotReady
-        stsNow = Status 'Get last player status.
+        Dim stsNow As EPlayerStatus = Status 'Get last player status.
         ' This is a 500 ms state machine. SongInfoSync, RecordStarted and RecordStop last one tick
         ' and then revert to StationPlaying.
         Select Case stsNow
@@ -743,7 +736,6 @@ Public Class RPlayer
     End Sub
 
     Private Sub fCallbackStreamInfo(ByVal buffer As IntPtr, ByVal length As Integer, ByVal user As IntPtr)
-        Dim bResult As Boolean = (buffer <> IntPtr.Zero) And (length = 0)
     End Sub
 
     Protected Sub fCallbackMetaSync(ByVal handle As Integer, ByVal channel As Integer, ByVal data As Integer, ByVal user As IntPtr)
