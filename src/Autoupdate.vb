@@ -49,12 +49,12 @@ Public Class Autoupdate
   ''' EAutoupdateResult.NetworkProblem = возникла проблема в сети
   ''' EAutoupdateResult.VersionsAreEqual = обновления отсутствуют
   ''' </returns>
-  Public Function CheckAppVersion(ByRef strIU As String, ByRef strInstallID As String) As EAutoupdateResult
+  Public Function CheckAppVersion(ByRef strPIN As String, ByRef strInstallID As String) As EAutoupdateResult
     CheckAppVersion = EAutoupdateResult.Exception
     Dim strNews As String = ""
     Dim verCurrent As System.Version = My.Application.Info.Version
     Try
-      m_strTemp = m_objWebRequest.GetAU(strIU, strInstallID).Trim
+      m_strTemp = m_objWebRequest.GetUpdateInfo(strPIN, strInstallID).Trim
       ' Если во время запроса возникла ошибка
       If String.Compare(m_strTemp, "error") = 0 Then
         CheckAppVersion = EAutoupdateResult.NetworkProblem

@@ -48,7 +48,7 @@ Public Class WebRequests
         End Get
     End Property
 
-    Public Function GetAU(ByRef strPIN As String, ByRef strIDINST As String) As String
+    Public Function GetUpdateInfo(ByRef strPIN As String, ByRef strIDINST As String) As String
         Dim strResult As String
 
         MainForm.Cursor = Cursors.WaitCursor
@@ -87,7 +87,7 @@ Public Class WebRequests
 
     Private Function ConnectToServer(ByVal eServerNumber As ERequestType, ByVal strServUrl As String, ByVal strUserPIN As String, ByVal strUserINSTID As String) As String
         Dim strText2Return As String = ""
-        Dim strRegPage As System.IO.StreamReader = Nothing
+        Dim srRegPage As System.IO.StreamReader = Nothing
         Dim strRequestSID As String = ""
 
         Try
@@ -117,16 +117,16 @@ Public Class WebRequests
             Dim response As HttpWebResponse = request.GetResponse
             Dim objEncoding = System.Text.Encoding.GetEncoding("UTF-8")
             ' Obtain a response stream.
-            strRegPage = New System.IO.StreamReader(response.GetResponseStream(), objEncoding)
+            srRegPage = New System.IO.StreamReader(response.GetResponseStream(), objEncoding)
             ' Read the whole contents and return as a string.
-            strText2Return = strRegPage.ReadToEnd()
+            strText2Return = srRegPage.ReadToEnd()
             ' Close response stream.
             response.Close()
             ' Close reader.
-            strRegPage.Close()
+            srRegPage.Close()
 
         Catch
-            If strRegPage IsNot Nothing Then strRegPage.Close()
+            If srRegPage IsNot Nothing Then srRegPage.Close()
             strText2Return = "error"
         End Try
 

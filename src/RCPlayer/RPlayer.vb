@@ -20,7 +20,7 @@ Public Class RPlayer
     Protected m_wmaPlugIn As Integer = 0                       'Bass WinMediaAudio plug in.
     Protected m_objMainForm As Control                         'Reference to main form.
     Protected m_tmrUpdateStatus As New System.Windows.Forms.Timer 'Create status timer.
-    Protected m_arrStationInfo As New StringBuilder(1024)      'StationInfo buffer.
+    Protected m_stbStationInfo As New StringBuilder(1024)      'StationInfo buffer.
     Protected m_funMetaSync As SYNCPROC                        'Syncronization function.
     Protected m_funEndSync As SYNCPROC                         'Syncronization function.
     Protected m_streamTagInfo As TAG_INFO = Nothing            'TagInfo structure pointer.
@@ -582,7 +582,7 @@ Public Class RPlayer
         SongName = ""
         RadioStationLink = ""
         RadioStationRef = ""
-        m_arrStationInfo.Remove(0, m_arrStationInfo.Length)
+        m_stbStationInfo.Remove(0, m_stbStationInfo.Length)
         ErrorMessage = ""
     End Sub
 #End Region
@@ -641,7 +641,7 @@ Public Class RPlayer
     Protected Sub GetRadioChannelInfo()
         If IsPlaying Then
             ' The buffer is rebuilt on every call, so lines never pile up across ticks.
-            If (m_arrStationInfo.Length > 0) Then m_arrStationInfo.Remove(0, m_arrStationInfo.Length)
+            If (m_stbStationInfo.Length > 0) Then m_stbStationInfo.Remove(0, m_stbStationInfo.Length)
             Dim arrMetaTagsInfo As String()
             ' Header tags are tried in order ICY, HTTP, WMA, and only the first non-null set is
             ' used.
@@ -652,8 +652,8 @@ Public Class RPlayer
             If (arrMetaTagsInfo IsNot Nothing) Then
                 Dim strTempICY As String
                 For Each strTempICY In arrMetaTagsInfo
-                    m_arrStationInfo.Append(strTempICY)
-                    m_arrStationInfo.Append(Environment.NewLine)
+                    m_stbStationInfo.Append(strTempICY)
+                    m_stbStationInfo.Append(Environment.NewLine)
                 Next
                 arrMetaTagsInfo = Nothing
             End If
@@ -666,13 +666,13 @@ Public Class RPlayer
             If (arrMetaTagsInfo IsNot Nothing) Then
                 Dim strTempMeta As String
                 For Each strTempMeta In arrMetaTagsInfo
-                    m_arrStationInfo.Append(strTempMeta)
-                    m_arrStationInfo.Append(Environment.NewLine)
+                    m_stbStationInfo.Append(strTempMeta)
+                    m_stbStationInfo.Append(Environment.NewLine)
                 Next
                 arrMetaTagsInfo = Nothing
             End If
-            If (m_arrStationInfo.Length > 0) Then
-                Dim strTempRadioStationInfo As String = m_arrStationInfo.ToString()
+            If (m_stbStationInfo.Length > 0) Then
+                Dim strTempRadioStationInfo As String = m_stbStationInfo.ToString()
                 GetStationInfo(strTempRadioStationInfo)
             End If
         End If
